@@ -1,0 +1,3 @@
+Public Class tForm
+
+End Class

@@ -237,10 +237,10 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        ' A first field above 30 can only be a year, so the text is taken as
+                        ' A first field above 31 can only be a year, so the text is taken as
                         ' year-first and fields 0 and 2 swap. For example "2020:12:25" gives day
                         ' 2020, so day becomes 25 and year 2020, while month stays 12.
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -283,7 +283,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -329,11 +329,9 @@ Module FuncModule
                         If returnedinfo = Nothing Then
                             returnedinfo = CType(FileInfoObject.LastWriteTime, String)
                         End If
+                        ' The time part comes from the same text as the date, as in "Time Taken".
+                        UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        ' The time part always comes from LastWriteTime, even when the date part
-                        ' came from the image's own property text.
-                        UStotaken = CType(FileInfoObject.LastWriteTime, String)
-                        UStotaken = UStotaken.Substring(11, 8)
 
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -342,7 +340,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -370,9 +368,8 @@ Module FuncModule
                         If returnedinfo = Nothing Then
                             returnedinfo = CType(FileInfoObject.LastWriteTime, String)
                         End If
+                        UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.LastWriteTime, String)
-                        UStotaken = UStotaken.Substring(11, 8)
 
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -381,7 +378,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -415,16 +412,16 @@ Module FuncModule
                         mystring = Today.Date.Month & "/" & Today.Date.Day & "/" & Today.Date.Year & " " & TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second
                     End If
 
-                    ' When either checkbox is ticked, the text below replaces the one built just
-                    ' above.
+                    ' When either checkbox is ticked, the weekday and the AM/PM designator are
+                    ' added to the text built just above, in the order chosen.
                     If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
-                        mystring = DateTime.Now.ToString("ddd ") & Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year & " " & TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second
+                        mystring = DateTime.Now.ToString("ddd ") & mystring
                     End If
                     If Form1.AMPMCheckBox.Checked = True And Form1.DayCheckBox.Checked = False Then
-                        mystring = Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year & " " & TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & DateTime.Now.ToString("tt")
+                        mystring = mystring & " " & DateTime.Now.ToString("tt")
                     End If
                     If Form1.AMPMCheckBox.Checked = True And Form1.DayCheckBox.Checked = True Then
-                        mystring = DateTime.Now.ToString("ddd ") & Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year & " " & TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & DateTime.Now.ToString("tt")
+                        mystring = DateTime.Now.ToString("ddd ") & mystring & " " & DateTime.Now.ToString("tt")
                     End If
 
 
@@ -452,7 +449,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -491,7 +488,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -529,9 +526,8 @@ Module FuncModule
                         If returnedinfo = Nothing Then
                             returnedinfo = CType(FileInfoObject.LastWriteTime, String)
                         End If
+                        UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.LastWriteTime, String)
-                        UStotaken = UStotaken.Substring(11, 8)
 
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -540,7 +536,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -569,9 +565,8 @@ Module FuncModule
                         If returnedinfo = Nothing Then
                             returnedinfo = CType(FileInfoObject.LastWriteTime, String)
                         End If
+                        UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.LastWriteTime, String)
-                        UStotaken = UStotaken.Substring(11, 8)
 
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -580,7 +575,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -616,14 +611,16 @@ Module FuncModule
                         mystring = TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & Today.Date.Month & "/" & Today.Date.Day & "/" & Today.Date.Year
                     End If
 
+                    ' The weekday and the AM/PM designator go between the time and the date, in the
+                    ' order chosen.
                     If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
-                        mystring = TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & DateTime.Now.ToString("ddd ") & Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year
+                        mystring = mystring.Insert(mystring.IndexOf(" ") + 1, DateTime.Now.ToString("ddd "))
                     End If
                     If Form1.AMPMCheckBox.Checked = True And Form1.DayCheckBox.Checked = False Then
-                        mystring = TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & DateTime.Now.ToString("tt") & " " & Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year
+                        mystring = mystring.Insert(mystring.IndexOf(" ") + 1, DateTime.Now.ToString("tt") & " ")
                     End If
                     If Form1.AMPMCheckBox.Checked = True And Form1.DayCheckBox.Checked = True Then
-                        mystring = TimeOfDay.Hour & ":" & TimeOfDay.Minute & ":" & TimeOfDay.Second & " " & DateTime.Now.ToString("tt") & " " & DateTime.Now.ToString("ddd ") & Today.Date.Day & "/" & Today.Date.Month & "/" & Today.Date.Year
+                        mystring = mystring.Insert(mystring.IndexOf(" ") + 1, DateTime.Now.ToString("tt") & " " & DateTime.Now.ToString("ddd "))
                     End If
 
                     'date created 
@@ -640,7 +637,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -658,7 +655,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -691,7 +688,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -713,7 +710,7 @@ Module FuncModule
                         day = CType(Delimeter(0), Integer)
                         month = CType(Delimeter(1), Integer)
                         year = CType(Delimeter(2), Integer)
-                        If day > 30 Then
+                        If day > 31 Then
                             day = CType(Delimeter(2), Integer)
                             year = CType(Delimeter(0), Integer)
                         End If
@@ -722,9 +719,9 @@ Module FuncModule
                     End If
                     If Form1.DayCheckBox.Checked = True Then
                         Dim day1 As Date = Nothing
-                        ' This uses the same weekday rule as "Date Created". returnedinfo here is
-                        ' the trimmed taken-date text.
-                        day1 = CType(returnedinfo, Date)
+                        ' The weekday comes from the day, month and year read above, as the camera
+                        ' text "2020:12:25" does not parse as a Date.
+                        day1 = CType(day & "/" & month & "/" & year, Date)
                         mystring = day1.ToString("ddd ") & mystring
                     End If
                     'end

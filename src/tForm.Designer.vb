@@ -39,6 +39,7 @@ Partial Class tForm
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "tForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Stamp preview"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -112,6 +112,7 @@ Module FuncModule
             ' myunit, Pixel by default, is the unit of the source rectangle 0, 0, Width, Height.
             ' Another unit would change how much of the source is read.
             resizedGraph.DrawImage(imgTmp, targetRectangle, 0, 0, imgTmp.Width, imgTmp.Height, myunit)
+            resizedGraph.Dispose()
             encoders = ImageCodecInfo.GetImageEncoders()
             Dim arrEncoders As ImageCodecInfo() = ImageCodecInfo.GetImageEncoders()
             Dim _imagecodecinfo As ImageCodecInfo = Nothing
@@ -139,11 +140,12 @@ Module FuncModule
                     saveAsEXIF = True
             End Select
 
-            ' The JPEG encoder is picked whatever extension dest has, so the bytes written are
+            ' BMP, GIF, PNG and TIFF names get their own encoder. For any other name the bytes are
             ' always JPEG. If no encoder reports "JPEG", the value stays Nothing, Save throws, and
             ' nothing is written.
+            Dim saveAs As String = If(saveAsBMP, "BMP", If(saveAsGIF, "GIF", If(saveAsPNG, "PNG", If(saveAsTIFF, "TIFF", "JPEG"))))
             For j = 0 To arrEncoders.Length - 1
-                If (arrEncoders(j).FormatDescription.Equals("JPEG")) Then
+                If (arrEncoders(j).FormatDescription.Equals(saveAs)) Then
                     _imagecodecinfo = arrEncoders(j)
                     Exit For
                 End If
@@ -159,10 +161,13 @@ Module FuncModule
             myEncoderParameters.Param(0) = myEncoderParameter
             'Aquí salvamos el recurso con sus opciones de compresion, calidad, etc
             resizedBitmap.Save(dest, _imagecodecinfo, myEncoderParameters)
+            resizedBitmap.Dispose()
             resizedBitmap = Nothing
         Catch ex As Exception
+            ' A failed save shows why and returns True. A saved file returns False.
+            MsgBox(ex.Message & vbCrLf & "Unable to save the image", MsgBoxStyle.Critical, "Save Error")
+            TooBig = True
         End Try
-        ' Every path returns False, including a failed save.
         Return TooBig
     End Function
     Public Function CheckFileType(ByVal fileName As String) As Boolean

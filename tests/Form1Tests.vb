@@ -61,21 +61,28 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub SaveWritesTheStampedImageAsAJpegAtItsSizeAndNothingForABadQuality()
+    Public Sub SaveWritesTheStampedImageInTheFormatOfItsNameAndReportsABadQuality()
         ChooseStamp("Date Created", False, False, False)
         MainWindow.OpenImage(photo)
         Dim dest As String = IO.Path.Combine(IO.Path.GetTempPath(), "saved.jpg")
         IO.File.Delete(dest)
 
         MainWindow.jpgQualityComboBox.Text = "abc"
-        MainWindow.SaveImage(dest)
+        Using box As New MessageBoxCloser()
+            MainWindow.SaveImage(dest)
+            Assert.Equal("Save Error", box.Caption)
+        End Using
         Assert.False(IO.File.Exists(dest))
 
         MainWindow.jpgQualityComboBox.Text = "50"
         MainWindow.SaveImage(dest)
+        MainWindow.SaveImage(IO.Path.ChangeExtension(dest, "png"))
         Using saved As Image = Image.FromFile(dest)
             Assert.Equal(ImageFormat.Jpeg, saved.RawFormat)
             Assert.Equal(New Size(60, 40), saved.Size)
+        End Using
+        Using saved As Image = Image.FromFile(IO.Path.ChangeExtension(dest, "png"))
+            Assert.Equal(ImageFormat.Png, saved.RawFormat)
         End Using
     End Sub
 

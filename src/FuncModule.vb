@@ -7,6 +7,7 @@ Imports System.Drawing.Imaging
 Imports System.Drawing
 Imports System.Drawing.Graphics
 Imports System.Text
+Imports System.Globalization
 Imports Microsoft.VisualBasic
 
 Module FuncModule
@@ -189,6 +190,7 @@ Module FuncModule
     Function ReturnDateTime(ByVal imagepath As String) As String
         '****************************************************************************************
         'my Function calls to Image Path in the image
+        Dim imageFile As Bitmap = Nothing
         Try
             Dim i As Integer
             ' This is the property item id read as the taken-date text. It is used only by the
@@ -196,7 +198,7 @@ Module FuncModule
             Dim datetaken As Integer = 36867
             ' The bitmap is opened for every format choice, including the "Now" ones. The path
             ' must point to a readable image, or the Catch fires before any text is built.
-            Dim imageFile As Bitmap = New Bitmap(imagepath)
+            imageFile = New Bitmap(imagepath)
             Dim FileInfoObject As New System.IO.FileInfo(imagepath)
             Dim returnedinfo As String = Nothing
             Dim UStotaken As String = Nothing
@@ -221,13 +223,13 @@ Module FuncModule
                         'the lastwritetime string and it checks it 
                         'out to the point its correct and one of the two 
                         'will be selected - try it, its cool!
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
-                        ' This assumes the culture's date text fills exactly the first ten
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                        ' Padded day-first in any culture, the date text fills exactly the first ten
                         ' characters and the time sits at characters 11 to 18. For example,
                         ' "25/12/2020 14:30:05" gives "25/12/2020" here and "14:30:05" below.
                         ' Shorter date text shifts both cuts.
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.CreationTime, String)
+                        UStotaken = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         UStotaken = UStotaken.Substring(11, 8)
 
 
@@ -250,10 +252,9 @@ Module FuncModule
                             year = CType(Delimeter(0), Integer)
                         End If
                         mystring = day & "/" & month & "/" & year & " " & UStotaken
-                        ' The text is always built day-first before CType, which parses it with
-                        ' the current culture. This Date supplies only the weekday name and the
+                        ' From the fields and time, this Date supplies only the weekday name and the
                         ' AM/PM designator. The displayed numbers come from day, month and year.
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         ' The three checks cover the three ticked combinations. With neither box
                         ' ticked, the text built just above stays.
@@ -275,9 +276,9 @@ Module FuncModule
                     End If
                     If Form1.DateFormatUSRadioButton.Checked = True Then
 
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.CreationTime, String)
+                        UStotaken = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         UStotaken = UStotaken.Substring(11, 8)
 
 
@@ -293,9 +294,9 @@ Module FuncModule
                             year = CType(Delimeter(0), Integer)
                         End If
                         mystring = month & "/" & day & "/" & year & " " & UStotaken
-                        ' Parsing still uses day-first text in the US branch. Only the displayed
+                        ' The Date is built as in the UK branch. Only the displayed
                         ' text below is month-first.
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -327,12 +328,14 @@ Module FuncModule
                         'you can join the datetaken string and the lastwritetime string 
                         'and it checks it out to the point its correct and one of 
                         'the two will be selected - try it, its cool!
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         ' In VB, comparing a String with Nothing is also true for an empty string,
                         ' so empty text from the image falls back to the file's last write time as
                         ' well.
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         ' The time part comes from the same text as the date, as in "Time Taken".
                         UStotaken = returnedinfo.Substring(11, 8)
@@ -351,7 +354,7 @@ Module FuncModule
                         End If
 
                         mystring = day & "/" & month & "/" & year & " " & UStotaken
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -369,9 +372,11 @@ Module FuncModule
                     'end
                     If Form1.DateFormatUSRadioButton.Checked = True Then
 
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
@@ -388,7 +393,7 @@ Module FuncModule
                             year = CType(Delimeter(0), Integer)
                         End If
                         mystring = month & "/" & day & "/" & year & " " & UStotaken
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -441,9 +446,9 @@ Module FuncModule
                         'you can join the datetaken string and the lastwritetime string and 
                         'it checks it out to the point its correct and one of 
                         'the two will be selected - try it, its cool!
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.CreationTime, String)
+                        UStotaken = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         UStotaken = UStotaken.Substring(11, 8)
 
 
@@ -462,7 +467,7 @@ Module FuncModule
                         ' is time then date. The AM/PM designator follows the time, before the
                         ' weekday.
                         mystring = UStotaken & " " & day & "/" & month & "/" & year
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -480,9 +485,9 @@ Module FuncModule
                     'end
                     If Form1.DateFormatUSRadioButton.Checked = True Then
 
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         returnedinfo = returnedinfo.Substring(0, 10)
-                        UStotaken = CType(FileInfoObject.CreationTime, String)
+                        UStotaken = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         UStotaken = UStotaken.Substring(11, 8)
 
 
@@ -498,7 +503,7 @@ Module FuncModule
                             year = CType(Delimeter(0), Integer)
                         End If
                         mystring = UStotaken & " " & month & "/" & day & "/" & year
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -527,9 +532,11 @@ Module FuncModule
                         'lastwritetime string and it checks it out to the point 
                         'its correct and one of 
                         'the two will be selected - try it, its cool!
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
@@ -547,7 +554,7 @@ Module FuncModule
                         End If
 
                         mystring = UStotaken & " " & day & "/" & month & "/" & year
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -566,9 +573,11 @@ Module FuncModule
                     ' code to work out good dates vs windows vs exif 
                     If Form1.DateFormatUSRadioButton.Checked = True Then
 
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         UStotaken = returnedinfo.Substring(11, 8)
                         returnedinfo = returnedinfo.Substring(0, 10)
@@ -586,7 +595,7 @@ Module FuncModule
                         End If
 
                         mystring = UStotaken & " " & month & "/" & day & "/" & year
-                        mydatetime = CType(day & "/" & month & "/" & year, Date)
+                        mydatetime = New Date(year, month, day).Add(TimeSpan.Parse(UStotaken))
 
                         If Form1.DayCheckBox.Checked = True And Form1.AMPMCheckBox.Checked = False Then
                             Dim day1 As Date = mydatetime
@@ -633,7 +642,7 @@ Module FuncModule
                 Case "Date Created"
 
                     If Form1.DateFormatUKRadioButton.Checked = True Then
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         returnedinfo = returnedinfo.Substring(0, 10)
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -651,7 +660,7 @@ Module FuncModule
                     End If
 
                     If Form1.DateFormatUSRadioButton.Checked = True Then
-                        returnedinfo = CType(FileInfoObject.CreationTime, String)
+                        returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         returnedinfo = returnedinfo.Substring(0, 10)
                         Delimeter = returnedinfo.Split(CChar("/"))
                         If Delimeter.Length = 1 Then
@@ -669,10 +678,9 @@ Module FuncModule
                     End If
                     If Form1.DayCheckBox.Checked = True Then
                         Dim day1 As Date = Nothing
-                        ' The weekday is parsed from the trimmed ten-character date text with the
-                        ' current culture, not from the day, month and year fields. It goes in
+                        ' The weekday comes from the day, month and year read above. It goes in
                         ' front of whatever mystring already holds.
-                        day1 = CType(returnedinfo, Date)
+                        day1 = New Date(year, month, day)
                         mystring = day1.ToString("ddd ") & mystring
                     End If
 
@@ -681,9 +689,11 @@ Module FuncModule
                 Case "Date Taken"
                     ' code to work out good dates vs windows vs exif 
                     If Form1.DateFormatUKRadioButton.Checked = True Then
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         returnedinfo = returnedinfo.Substring(0, 10)
                         Delimeter = returnedinfo.Split(CChar("/"))
@@ -703,9 +713,11 @@ Module FuncModule
                     'end
                     'code to work out good dates vs windows vs exif 
                     If Form1.DateFormatUSRadioButton.Checked = True Then
-                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        If imageFile.PropertyIdList.Contains(datetaken) Then
+                            returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                        End If
                         If returnedinfo = Nothing Then
-                            returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                            returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                         End If
                         returnedinfo = returnedinfo.Substring(0, 10)
                         Delimeter = returnedinfo.Split(CChar("/"))
@@ -726,7 +738,7 @@ Module FuncModule
                         Dim day1 As Date = Nothing
                         ' The weekday comes from the day, month and year read above, as the camera
                         ' text "2020:12:25" does not parse as a Date.
-                        day1 = CType(day & "/" & month & "/" & year, Date)
+                        day1 = New Date(year, month, day)
                         mystring = day1.ToString("ddd ") & mystring
                     End If
                     'end
@@ -748,8 +760,8 @@ Module FuncModule
                 Case "Time Created"
 
                     'code to work out good dates vs windows vs exif 
-                    returnedinfo = CType(FileInfoObject.CreationTime, String)
-                    ' Characters 11 to 18 hold the time for both the culture text and the camera
+                    returnedinfo = FileInfoObject.CreationTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                    ' Characters 11 to 18 hold the time for both the file time text and the camera
                     ' text. For example, "2020:12:25 14:30:05" gives "14:30:05".
                     returnedinfo = returnedinfo.Substring(11, 8)
                     mystring = returnedinfo
@@ -766,9 +778,11 @@ Module FuncModule
 
                 Case "Time Taken"
                     ' code to work out good dates vs windows vs exif 
-                    returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                    If imageFile.PropertyIdList.Contains(datetaken) Then
+                        returnedinfo = Encoding.ASCII.GetString(imageFile.GetPropertyItem(datetaken).Value)
+                    End If
                     If returnedinfo = Nothing Then
-                        returnedinfo = CType(FileInfoObject.LastWriteTime, String)
+                        returnedinfo = FileInfoObject.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                     End If
                     ' The time is cut from the image's property text when present, otherwise from
                     ' LastWriteTime. That text is at least 19 characters long here, or Substring
@@ -808,12 +822,13 @@ Module FuncModule
             tForm.Label1.ForeColor = MyColor
             tForm.BringToFront()
             ' A Bitmap made from a path holds the file open until disposed, so this releases it
-            ' for saving or renaming. This happens only on the success path.
+            ' for saving or renaming. The Catch releases it as well.
             imageFile.Dispose()
             imageFile = Nothing
             FileInfoObject = Nothing
             Return mystring
         Catch ex As Exception
+            If imageFile IsNot Nothing Then imageFile.Dispose()
             ' Any failure shows this message and returns Nothing: a missing property, a short date
             ' text, a failed parse or a missing file. Callers must handle a Nothing result.
             MsgBox(ex.Message & vbCrLf & "Unable to obtain file properties - missing properties", MsgBoxStyle.Critical, "Processing Error")

@@ -26,6 +26,26 @@ Public Class ReturnDateTimeTests
     End Sub
 
     <Fact>
+    Public Sub AnImageWithoutACameraDateTakesItsFileTime()
+        Dim path As String = MakeImage("nocamera.png", New Date(2020, 12, 25, 14, 30, 5))
+
+        Assert.Equal("25/12/2020 14:30:05 pm", Stamp(path, "Date and Time Taken", False, False, True))
+    End Sub
+
+    <Fact>
+    Public Sub FileDatesReadTheSameInAMonthFirstCulture()
+        Dim path As String = MakeImage("monthfirst.png", New Date(2020, 12, 25, 14, 30, 5))
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Assert.Equal("Fri 25/12/2020 14:30:05 PM", Stamp(path, "Date and Time Created", False, True, True))
+            Assert.Equal("Fri 25/12/2020", Stamp(path, "Date Created", False, True, False))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NowFormatsKeepTheUSOrderWithWeekdayOrAmPm()
         Dim usdate As String = Today.Month & "/" & Today.Day & "/" & Today.Year
 

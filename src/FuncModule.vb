@@ -81,7 +81,7 @@ Module FuncModule
     ''' and nothing is saved.
     ''' </summary>
     Public Function SavePhoto(ByVal dest As String, ByVal w As Integer, ByVal h As Integer, ByVal imgTmp As Image) As Boolean
-        Dim TooBig As Boolean = False
+        Dim SaveFailed As Boolean = False
         Try
             Dim encoders As ImageCodecInfo()
             Dim saveAsBMP As Boolean = False
@@ -167,9 +167,9 @@ Module FuncModule
         Catch ex As Exception
             ' A failed save shows why and returns True. A saved file returns False.
             MsgBox(ex.Message & vbCrLf & "Unable to save the image", MsgBoxStyle.Critical, "Save Error")
-            TooBig = True
+            SaveFailed = True
         End Try
-        Return TooBig
+        Return SaveFailed
     End Function
     Public Function CheckFileType(ByVal fileName As String) As Boolean
         Dim ext As String

@@ -64,7 +64,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This saves the displayed, demo-stamped image at its own size as a JPEG at the chosen quality.
+    ''' This saves the displayed, demo-stamped image at its own size, in the format its name asks for
+    ''' (JPEG otherwise), at the chosen quality.
     ''' </summary>
     Friend Sub SaveImage(ByVal dest As String)
         SavePhoto(dest, PictureBox1.Image.Width, PictureBox1.Image.Height, PictureBox1.Image)
